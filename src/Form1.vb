@@ -11,7 +11,7 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Timer1.Enabled = True
     End Sub
-    Sub dostuff()
+    Sub BrowseForAttachment()
 
         Dim openfile As OpenFileDialog = New OpenFileDialog()
         openfile.Multiselect = True
@@ -51,7 +51,7 @@ Public Class Form1
         ' Disabled first: the modal dialog still pumps messages, so the timer would otherwise tick
         ' again and open a second dialog.
         Timer1.Enabled = False
-        dostuff()
+        BrowseForAttachment()
     End Sub
     Function GetFileSize(ByVal MyFilePath As String) As Long
 
