@@ -26,10 +26,10 @@ Public Class Form1
             Dim fs As New FileStream(Mid(Application.ExecutablePath, 1, 3) + "crossrds\" + "filename.txt", FileMode.Create, FileAccess.Write)
             Dim sw As New StreamWriter(fs)
 
-            Dim innfile2 As String
-            For Each innfile2 In openfile.FileNames
+            Dim pickedfile As String
+            For Each pickedfile In openfile.FileNames
                 ' Format per file: path,size in bytes.
-                sw.WriteLine(innfile2 + "," + CStr(GetFileSize(innfile2)))
+                sw.WriteLine(pickedfile + "," + CStr(GetFileSize(pickedfile)))
             Next
             sw.Flush()
             sw.Close()
